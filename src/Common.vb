@@ -78,8 +78,9 @@ Public Class Common
     End Function
     Public Shared Function getFolderFromFullFilePath(ByVal strFullFilePath As String) As String
         Try
-            ' The folder keeps its trailing backslash. A path with no backslash gives "".
-            getFolderFromFullFilePath = Mid(strFullFilePath, 1, InStrRev(strFullFilePath, "\"))
+            ' The folder keeps its trailing separator (IO.Path.DirectorySeparatorChar). A path with no
+            ' separator gives "".
+            getFolderFromFullFilePath = Mid(strFullFilePath, 1, InStrRev(strFullFilePath, IO.Path.DirectorySeparatorChar))
         Catch ex As Exception
             getFolderFromFullFilePath = ""
         End Try
@@ -176,13 +177,13 @@ Public Class Common
             nZ = valueToCheck
         End If
     End Function
-    'provide a good path naming convention
+    'provide a good path naming convention: the path ends with IO.Path.DirectorySeparatorChar
     Public Shared Function ProperPath(ByVal thePath As String) As String
         On Error Resume Next
-        If Mid(thePath, Len(thePath)) = "\" Then
+        If Mid(thePath, Len(thePath)) = IO.Path.DirectorySeparatorChar Then
             ProperPath = thePath
         Else
-            ProperPath = thePath & "\"
+            ProperPath = thePath & IO.Path.DirectorySeparatorChar
         End If
     End Function
 

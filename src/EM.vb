@@ -55,7 +55,7 @@ Module EM
         On Error Resume Next
         Dim dtNextUpdate As Date
 
-        dtNextUpdate = Date.Parse(Format(Now, "dd/MM/yyyy") & " " & intHour & ":" & intMinute)
+        dtNextUpdate = Date.Parse(Format(Now, "yyyy-MM-dd") & " " & intHour & ":" & intMinute)
         ' A time already passed today moves to the same time tomorrow. For example, at 14:30 with
         ' 6:00 requested, the result is 6:00 the next day. A time equal to Now is not moved.
         If dtNextUpdate < Now Then
