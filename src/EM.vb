@@ -33,7 +33,7 @@ Module EM
     Public Function GetExternalIp() As String
         Try
             Dim wc As New WebClient()
-            Dim ip As String = wc.DownloadString("http://checkip.dyndns.org/")
+            Dim ip As String = wc.DownloadString(My.Settings.ExternalIpUrl)
 
             Dim myRegex As New Regex("\d{1,3}\.\d{1,3}\.\d{1,3}\.\d{1,3}")
             Dim matches As MatchCollection = myRegex.Matches(ip)
