@@ -55,7 +55,8 @@ Module EM
         On Error Resume Next
         Dim dtNextUpdate As Date
 
-        dtNextUpdate = Date.Parse(Format(Now, "yyyy-MM-dd") & " " & intHour & ":" & intMinute)
+        ' Today plus the hours and minutes, so 24:00 is the coming midnight and 7:60 is 8:00.
+        dtNextUpdate = DateAdd(DateInterval.Minute, intHour * 60 + intMinute, Today)
         ' A time already passed today moves to the same time tomorrow. For example, at 14:30 with
         ' 6:00 requested, the result is 6:00 the next day. A time equal to Now is not moved.
         If dtNextUpdate < Now Then
