@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports System.Threading
 
 Public Class EMTests
@@ -90,18 +89,12 @@ Public Class EMTests
 
     <Fact>
     Public Sub NextRestartIsTodayOrTomorrowAtTheGivenTime()
-        Dim culPrevious As CultureInfo = Thread.CurrentThread.CurrentCulture
-        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-        Try
-            ' The current minute has begun, so it comes next tomorrow; 23:59 comes today; 24:00 is the
-            ' coming midnight and 7:60 is 8:00. Each is the first such time that is not past.
-            For Each intTime As Integer() In {({Now.Hour, Now.Minute}), ({23, 59}), ({24, 0}), ({7, 60})}
-                Dim dtNext As Date = EM.monitorTimeNextUpdate(intTime(0), intTime(1))
-                Assert.Equal(TimeSpan.FromMinutes((intTime(0) * 60 + intTime(1)) Mod (24 * 60)), dtNext.TimeOfDay)
-                Assert.True(dtNext >= Now AndAlso dtNext <= Now.AddDays(1))
-            Next
-        Finally
-            Thread.CurrentThread.CurrentCulture = culPrevious
-        End Try
+        ' The current minute has begun, so it comes next tomorrow; 23:59 comes today; 24:00 is the
+        ' coming midnight and 7:60 is 8:00. Each is the first such time that is not past.
+        For Each intTime As Integer() In {({Now.Hour, Now.Minute}), ({23, 59}), ({24, 0}), ({7, 60})}
+            Dim dtNext As Date = EM.monitorTimeNextUpdate(intTime(0), intTime(1))
+            Assert.Equal(TimeSpan.FromMinutes((intTime(0) * 60 + intTime(1)) Mod (24 * 60)), dtNext.TimeOfDay)
+            Assert.True(dtNext >= Now AndAlso dtNext <= Now.AddDays(1))
+        Next
     End Sub
 End Class
