@@ -72,17 +72,17 @@ Public Class Backup
     End Sub
 
     ''' <summary>
-    ''' Writes all five choices and saves them on every checkbox change, but only once the form has
-    ''' loaded.
+    ''' Writes the choices of the enabled boxes and saves them on every checkbox change, but only once
+    ''' the form has loaded. A box disabled for a missing file keeps the stored preference.
     ''' </summary>
     Private Sub SaveSettings()
         Try
             If bolFormIsLoaded Then
-                My.Settings.BackupConfig = chkServerConfig.Checked
-                My.Settings.BackupBases = chkPlayerBases.Checked
-                My.Settings.BackupClanMap = chkClanMap.Checked
-                My.Settings.BackupChatLog = chkChatLog.Checked
-                My.Settings.BackupChatLogFull = chkChatLogFull.Checked
+                If chkServerConfig.Enabled Then My.Settings.BackupConfig = chkServerConfig.Checked
+                If chkPlayerBases.Enabled Then My.Settings.BackupBases = chkPlayerBases.Checked
+                If chkClanMap.Enabled Then My.Settings.BackupClanMap = chkClanMap.Checked
+                If chkChatLog.Enabled Then My.Settings.BackupChatLog = chkChatLog.Checked
+                If chkChatLogFull.Enabled Then My.Settings.BackupChatLogFull = chkChatLogFull.Checked
 
                 My.Settings.Save()
             End If
@@ -119,54 +119,62 @@ Public Class Backup
                         Exit Sub
                     End If
                 End If
-
-                'Delete the old backup files before copying
-                If IO.File.Exists(strBackupFolder & "text2.dat") Then Kill(strBackupFolder & "text2.dat")
-
-                If IO.File.Exists(strBackupFolder & "universemulti.txt") Then Kill(strBackupFolder & "universemulti.txt")
-
-                If IO.File.Exists(strBackupFolder & "clanmap.txt") Then Kill(strBackupFolder & "clanmap.txt")
-
-                If IO.File.Exists(strBackupFolder & "chatlog.txt") Then Kill(strBackupFolder & "chatlog.txt")
-
-                If IO.File.Exists(strBackupFolder & "chatlogfull.txt") Then Kill(strBackupFolder & "chatlogfull.txt")
             Else
                 MsgBox("The destination folder could not be found. Backup terminated.", _
                        MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
 
+            ' Each chosen file is first copied in as "<name>.new", so a failed copy leaves the old
+            ' backup whole.
             If chkServerConfig.Checked = True Then
                 strBackupPath = strSourcePath & "text2.dat"
-                IO.File.Copy(strBackupPath, strBackupFolder & "text2.dat")
+                IO.File.Copy(strBackupPath, strBackupFolder & "text2.dat.new", True)
             End If
 
             If chkPlayerBases.Checked = True Then
                 strBackupPath = strSourcePath & "universemulti.txt"
-                IO.File.Copy(strBackupPath, strBackupFolder & "universemulti.txt")
+                IO.File.Copy(strBackupPath, strBackupFolder & "universemulti.txt.new", True)
             End If
 
             If chkClanMap.Checked = True Then
                 strBackupPath = strSourcePath & "clanmap.txt"
-                IO.File.Copy(strBackupPath, strBackupFolder & "clanmap.txt")
+                IO.File.Copy(strBackupPath, strBackupFolder & "clanmap.txt.new", True)
             End If
 
             If chkChatLog.Checked = True Then
                 strBackupPath = strSourcePath & "chatlog.txt"
-                IO.File.Copy(strBackupPath, strBackupFolder & "chatlog.txt")
+                IO.File.Copy(strBackupPath, strBackupFolder & "chatlog.txt.new", True)
             End If
 
             If chkChatLogFull.Checked = True Then
                 strBackupPath = strSourcePath & "chatlogfull.txt"
-                IO.File.Copy(strBackupPath, strBackupFolder & "chatlogfull.txt")
+                IO.File.Copy(strBackupPath, strBackupFolder & "chatlogfull.txt.new", True)
             End If
+
+            'Delete the old backup files, then give the new copies their names
+            If IO.File.Exists(strBackupFolder & "text2.dat") Then Kill(strBackupFolder & "text2.dat")
+
+            If IO.File.Exists(strBackupFolder & "universemulti.txt") Then Kill(strBackupFolder & "universemulti.txt")
+
+            If IO.File.Exists(strBackupFolder & "clanmap.txt") Then Kill(strBackupFolder & "clanmap.txt")
+
+            If IO.File.Exists(strBackupFolder & "chatlog.txt") Then Kill(strBackupFolder & "chatlog.txt")
+
+            If IO.File.Exists(strBackupFolder & "chatlogfull.txt") Then Kill(strBackupFolder & "chatlogfull.txt")
+
+            If chkServerConfig.Checked = True Then Rename(strBackupFolder & "text2.dat.new", strBackupFolder & "text2.dat")
+            If chkPlayerBases.Checked = True Then Rename(strBackupFolder & "universemulti.txt.new", strBackupFolder & "universemulti.txt")
+            If chkClanMap.Checked = True Then Rename(strBackupFolder & "clanmap.txt.new", strBackupFolder & "clanmap.txt")
+            If chkChatLog.Checked = True Then Rename(strBackupFolder & "chatlog.txt.new", strBackupFolder & "chatlog.txt")
+            If chkChatLogFull.Checked = True Then Rename(strBackupFolder & "chatlogfull.txt.new", strBackupFolder & "chatlogfull.txt")
 
             MsgBox("Backup completed successfully!", _
                                  MsgBoxStyle.Information)
 
         Catch ex As Exception
-            ' Any failed delete or copy ends up here, and the files already handled stay as they
-            ' are.
+            ' Any failed copy, delete or rename ends up here, and the files already handled stay as
+            ' they are. Before the old backup is deleted, that means it is still whole.
             MsgBox("Error backing up: " & Err.Description, _
                    MsgBoxStyle.Exclamation)
         End Try

@@ -87,6 +87,8 @@ Public Class Common
 
     End Function
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
     Public Shared Function CreateTextIcon(ByVal Text As String, ByVal Font As Font, ByVal Colour As Color,
                                           Optional ByVal BackgroundIcon As Icon = Nothing,
                                           Optional ByVal IconWidth As Integer = 16, Optional ByVal IconHeight As Integer = 16) As Icon
@@ -103,9 +105,12 @@ Public Class Common
         'If we are adding text to a pre-existing background, draw the background first.
         If (Not IsNothing(BackgroundIcon)) Then
             objCanvas.InterpolationMode = InterpolationMode.HighQualityBicubic
-            objCanvas.DrawImage(BackgroundIcon.ToBitmap(), 0, 0, IconWidth, IconHeight)
+            Using objBackground As Bitmap = BackgroundIcon.ToBitmap()
+                objCanvas.DrawImage(objBackground, 0, 0, IconWidth, IconHeight)
+            End Using
         Else
             'Start with a transparant backgound.
+            objCanvas.Dispose()
             objCanvas = Graphics.FromImage(objBitmap)
         End If
 
@@ -115,10 +120,15 @@ Public Class Common
         'Get the HIcon handle
         Dim hIcon As IntPtr = objBitmap.GetHicon()
 
-        'Create a new icon wrapper around the window-native HIcon handle.
-        Dim objIcon As Icon = Icon.FromHandle(hIcon)
+        'Copy the icon around the window-native HIcon handle; the copy owns its own handle, so the
+        'HIcon is destroyed (Windows only, as Mono elsewhere has no user32).
+        Dim objIcon As Icon = CType(Icon.FromHandle(hIcon).Clone(), Icon)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
 
-        'Release the references to the Bitmap and the Brush.
+        'Release the canvas, the Bitmap and the Brush.
+        objCanvas.Dispose()
+        objBitmap.Dispose()
+        objBrush.Dispose()
         objBitmap = Nothing
         objBrush = Nothing
 

@@ -303,7 +303,7 @@ Module EM
 
     Public Function LoadBasesIntoListView(ByVal lstView As ListViewFlickerFree, ByVal strBasesFile As String) As Integer
         Dim intBases As Integer = 0
-        Dim intSelectedItem As Integer
+        Dim intSelectedItem As Integer = -1
         ' save last selected item so we can select it again later
         If lstView.Items.Count > 0 Then
             If lstView.SelectedItems.Count = 1 Then
@@ -314,6 +314,7 @@ Module EM
         lstView.Items.Clear()
 
         BasesListHTML = ""
+        Dim objStreamReader As StreamReader = Nothing
 
         Try
 
@@ -323,14 +324,14 @@ Module EM
 
             Dim strStorage = ""
             Dim strValues(12) As String
-            Dim objStreamReader As New StreamReader(strBasesFile)
+            objStreamReader = New StreamReader(strBasesFile)
             Dim strTempValue As String = ""
 
             While objStreamReader.Peek() <> -1
                 strStorage = objStreamReader.ReadLine()
                 ' Only lines starting with "-Station" become rows. Field 0 is the tag, and each
                 ' later field keeps the text after its "=". A matching line with fewer than ten
-                ' fields throws, and the Catch returns 0.
+                ' fields throws, and the Catch closes the file and returns 0.
                 If Left(strStorage, 8) = "-Station" Then
 
                     strValues = Split(strStorage, ",")
@@ -386,8 +387,9 @@ Module EM
             objStreamReader.Close()
 
 
-            ' The saved index is reused only if it is still in range after the list is rebuilt.
-            If lstView.Items.Count > 0 And intSelectedItem < lstView.Items.Count Then
+            ' The saved index is reused only if a row was selected and it is still in range after
+            ' the list is rebuilt.
+            If intSelectedItem >= 0 And intSelectedItem < lstView.Items.Count Then
 
                 lstView.Items(intSelectedItem).Selected = True
                 lstView.Items(intSelectedItem).Focused = True
@@ -397,7 +399,7 @@ Module EM
             End If
 
         Catch
-
+            If objStreamReader IsNot Nothing Then objStreamReader.Close()
             Return 0
         End Try
 
@@ -406,7 +408,7 @@ Module EM
 
     Public Function LoadPlayersIntoListView(ByVal lstView As ListViewFlickerFree, ByVal strPlayersFile As String) As Integer
         Dim intPlayers = 0
-        Dim intSelectedItem As Integer
+        Dim intSelectedItem As Integer = -1
         ' save last selected item so we can select it again later
         If lstView.Items.Count > 0 Then
             If lstView.SelectedItems.Count = 1 Then
@@ -454,7 +456,7 @@ Module EM
                 PlayerListHTML &= "</table>"
             End If
 
-            If lstView.Items.Count > 0 And intSelectedItem < lstView.Items.Count Then
+            If intSelectedItem >= 0 And intSelectedItem < lstView.Items.Count Then
                 lstView.Items(intSelectedItem).Selected = True
                 lstView.Items(intSelectedItem).Focused = True
 

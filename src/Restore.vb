@@ -126,34 +126,39 @@ Public Class Restore
 
             ' Server config
             If Me.chkServerConfig.Checked = True Then
-                ' File.Copy is called without overwrite and would throw if the target existed, so
-                ' the current file is deleted first.
+                ' The backup is copied in beside the current file first, so a failed copy leaves the
+                ' current file in place.
+                File.Copy(strBackupFolder & "text2.dat", strDestination & "text2.dat.new", True)
                 If File.Exists(strDestination & "text2.dat") = True Then Kill(strDestination & "text2.dat")
-                File.Copy(strBackupFolder & "text2.dat", strDestination & "text2.dat")
+                Rename(strDestination & "text2.dat.new", strDestination & "text2.dat")
             End If
 
             ' Players
             If Me.chkPlayerBases.Checked = True Then
+                File.Copy(strBackupFolder & "universemulti.txt", strDestination & "universemulti.txt.new", True)
                 If File.Exists(strDestination & "universemulti.txt") = True Then Kill(strDestination & "universemulti.txt")
-                File.Copy(strBackupFolder & "universemulti.txt", strDestination & "universemulti.txt")
+                Rename(strDestination & "universemulti.txt.new", strDestination & "universemulti.txt")
             End If
 
             ' Clan map
             If Me.chkClanMap.Checked = True Then
+                File.Copy(strBackupFolder & "clanmap.txt", strDestination & "clanmap.txt.new", True)
                 If File.Exists(strDestination & "clanmap.txt") = True Then Kill(strDestination & "clanmap.txt")
-                File.Copy(strBackupFolder & "clanmap.txt", strDestination & "clanmap.txt")
+                Rename(strDestination & "clanmap.txt.new", strDestination & "clanmap.txt")
             End If
 
             ' Chat log
             If Me.chkChatLog.Checked = True Then
+                File.Copy(strBackupFolder & "chatlog.txt", strDestination & "chatlog.txt.new", True)
                 If File.Exists(strDestination & "chatlog.txt") = True Then Kill(strDestination & "chatlog.txt")
-                File.Copy(strBackupFolder & "chatlog.txt", strDestination & "chatlog.txt")
+                Rename(strDestination & "chatlog.txt.new", strDestination & "chatlog.txt")
             End If
 
             ' Full chat log
             If Me.chkChatLogFull.Checked = True Then
+                File.Copy(strBackupFolder & "chatlogfull.txt", strDestination & "chatlogfull.txt.new", True)
                 If File.Exists(strDestination & "chatlogfull.txt") = True Then Kill(strDestination & "chatlogfull.txt")
-                File.Copy(strBackupFolder & "chatlogfull.txt", strDestination & "chatlogfull.txt")
+                Rename(strDestination & "chatlogfull.txt.new", strDestination & "chatlogfull.txt")
             End If
 
             MsgBox("Restore completed successfully!", MsgBoxStyle.Information)

@@ -59,7 +59,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub BackupCopiesTheTickedFilesThatExist()
-        NewServerFolder()
+        Dim strServer As String = NewServerFolder()
         Dim strBackup As String = NewFolder()
         My.Settings.BackupPath = strBackup
         Using frm As New Backup, answerer As New DialogAnswerer("OK", "OK")
@@ -73,6 +73,17 @@ Public Class DialogTests
         Assert.Equal(Text2Dat, File.ReadAllText(strBackup & "text2.dat"))
         Assert.Equal(UniverseTxt, File.ReadAllText(strBackup & "universemulti.txt"))
         Assert.False(File.Exists(strBackup & "clanmap.txt"))
+
+        ' A copy that fails, here on a locked file, leaves the previous backup whole.
+        File.WriteAllText(strServer & "text2.dat", "200=Changed")
+        Using frm As New Backup, answerer As New DialogAnswerer("OK", "Yes", "OK"),
+              fsLocked As New FileStream(strServer & "universemulti.txt", FileMode.Open, FileAccess.Read, FileShare.None)
+            frm.Show()
+            frm.butBackup.PerformClick()
+            Assert.Equal({"DialogForm", "MessageBoxForm", "MessageBoxForm"}, answerer.Answered)
+        End Using
+        Assert.Equal(Text2Dat, File.ReadAllText(strBackup & "text2.dat"))
+        Assert.Equal(UniverseTxt, File.ReadAllText(strBackup & "universemulti.txt"))
     End Sub
 
     <Fact>
@@ -104,5 +115,15 @@ Public Class DialogTests
         Assert.Equal("200=Restored" & vbCrLf, File.ReadAllText(strServer & "text2.dat"))
         Assert.Equal("old chat", File.ReadAllText(strServer & "chatlog.txt"))
         Assert.Equal(UniverseTxt, File.ReadAllText(strServer & "universemulti.txt"))
+
+        ' A copy that fails, here on a locked backup file, leaves the server's file in place.
+        File.WriteAllText(strServer & "text2.dat", Text2Dat)
+        Using answerer As New DialogAnswerer("OK", "Yes", "OK"), frm As New Restore,
+              fsLocked As New FileStream(My.Settings.BackupPath & "text2.dat", FileMode.Open, FileAccess.Read, FileShare.None)
+            frm.Show()
+            frm.butRestore.PerformClick()
+            Assert.Equal({"DialogForm", "MessageBoxForm", "MessageBoxForm"}, answerer.Answered)
+        End Using
+        Assert.Equal(Text2Dat, File.ReadAllText(strServer & "text2.dat"))
     End Sub
 End Class
