@@ -2,7 +2,6 @@ Option Strict On
 Option Explicit On 
 
 Imports System.IO
-Imports System.Runtime.CompilerServices
 
 ''' <summary>
 ''' Dialog that copies the chosen files from a backup folder over the server's current files, after
@@ -115,7 +114,7 @@ Public Class Restore
             If Directory.Exists(strDestination) = True Then
                 ' DefaultButton2 makes No the default answer, so pressing Enter does not overwrite
                 ' anything.
-                Dim result As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Are you sure you want to restore selected files from the backup? This operation is not reversible.", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2)
+                Dim result As MsgBoxResult = MsgBox("Are you sure you want to restore selected files from the backup? This operation is not reversible.", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2)
                 If result = MsgBoxResult.No Then
                     Exit Sub
                 End If
@@ -133,7 +132,7 @@ Public Class Restore
                 Rename(strDestination & "text2.dat.new", strDestination & "text2.dat")
             End If
 
-            ' Players
+            ' Player bases
             If Me.chkPlayerBases.Checked = True Then
                 File.Copy(strBackupFolder & "universemulti.txt", strDestination & "universemulti.txt.new", True)
                 If File.Exists(strDestination & "universemulti.txt") = True Then Kill(strDestination & "universemulti.txt")
@@ -174,7 +173,7 @@ Public Class Restore
 
 #Region "Form methods"
     ' Form load
-    Private Sub Backup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Restore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Any failure in this setup moves on to the next line instead of stopping, so the folder
         ' dialog is still shown.
         On Error Resume Next
@@ -210,7 +209,7 @@ Public Class Restore
     Private Sub chkChatLogFull_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkChatLogFull.CheckedChanged
     End Sub
 
-    Private Sub butBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRestore.Click
+    Private Sub butRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRestore.Click
         Try
             ' Refuses to start when all five items are unticked.
             If Me.chkChatLog.Checked = False And Me.chkChatLogFull.Checked = False And Me.chkClanMap.Checked = False And Me.chkPlayerBases.Checked = False And Me.chkServerConfig.Checked = False Then
