@@ -156,7 +156,7 @@ Public Class Common
             PrintLine(intFileHandle, strHeader)
         End If
         ' Each line is the current time, a tab, then the text.
-        PrintLine(intFileHandle, Now & Chr(9) & strText)
+        PrintLine(intFileHandle, Now & vbTab & strText)
         FileClose(intFileHandle)
     End Sub
     Public Shared Function ConvertBytes(ByVal theBytes As String) As String

@@ -1,7 +1,5 @@
 Imports System.IO
 Imports System.Net
-Imports System.Text
-
 Imports System.Text.RegularExpressions
 
 Module EM
@@ -213,12 +211,12 @@ Module EM
         Try
             Dim strFile As String = ""
             Dim match As Match
-            Dim reg As System.Text.RegularExpressions.Regex
+            Dim reg As Regex
 
             ' The key is put into the pattern unescaped, so regex characters in strConfigLine
             ' change what matches. A match must be followed by vbNewLine, so a key on a last line
             ' with no line break is not found.
-            reg = New System.Text.RegularExpressions.Regex(strConfigLine & "=(.)*(" & vbNewLine & "|" & vbNewLine & ")")
+            reg = New Regex(strConfigLine & "=(.)*(" & vbNewLine & "|" & vbNewLine & ")")
             strFile = File.ReadAllText(strFilename)
             ' An empty file returns "" without running the match.
             If strFile = "" Then

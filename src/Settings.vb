@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Class Settings
     ''' <summary>
     ''' Stays False until Settings_Load has filled the controls, so SaveSettings cannot write the
